@@ -58,10 +58,9 @@ Public Class MainForm
         da.Fill(ds, "結合")
 
         'データテーブルに接続
-        grdCompany.DataSource = ds
         ' Must match the table name given to Fill and the table style MappingName, or the
         ' designer column layout is not applied.
-        grdCompany.DataMember = "結合"
+        grdCompany.SetDataBinding(ds, "結合")
 
     End Sub
 

@@ -1,0 +1,13 @@
+Namespace My
+
+    ' MyType WindowsForms の起動時に作成するフォーム
+    Partial Friend Class MyApplication
+
+        <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
+        Protected Overrides Sub OnCreateMainForm()
+            Me.MainForm = Global.MyWinApp6.MainForm
+        End Sub
+
+    End Class
+
+End Namespace

@@ -1,0 +1,99 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>
+''' A program started as its user starts it: through its own entry point, on a UI thread of its own.
+''' The test reaches its MainForm through Invoke, and reads and closes its message boxes.
+''' </summary>
+Public NotInheritable Class Running(Of T As Form)
+    Implements IDisposable
+
+    Public ReadOnly Form As T
+    Private ReadOnly uiThread As Thread
+
+    Public Sub New()
+        Dim entry = GetType(T).Assembly.EntryPoint
+        uiThread = New Thread(Sub() entry.Invoke(Nothing, If(entry.GetParameters().Length = 0, Nothing, {New String() {}})))
+        uiThread.SetApartmentState(ApartmentState.STA)
+        uiThread.Start()
+        Form = WaitFor(Function() OpenForms().OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso f.IsHandleCreated))
+        ' Queued behind the UI thread's own work, so its Load handler has run when this returns.
+        Ui(Function(f) f.Text)
+    End Sub
+
+    ''' <summary>Runs action on the program's UI thread; its exception comes back here.</summary>
+    Public Sub Ui(action As Action(Of T))
+        Form.Invoke(action, Form)
+    End Sub
+
+    Public Function Ui(Of R)(read As Func(Of T, R)) As R
+        Return CType(Form.Invoke(read, Form), R)
+    End Function
+
+    ''' <summary>What a grid shows under its table style: a line per row, cells joined by commas.</summary>
+    Public Function Rows(grid As Func(Of T, DataGrid)) As String()
+        Return Ui(Function(f)
+                      Dim g = grid(f)
+                      Dim list = CType(g.BindingContext(g.DataSource, g.DataMember), CurrencyManager)
+                      Dim columns = g.TableStyles(CType(list.List, DataView).Table.TableName).GridColumnStyles.Count
+                      Return Enumerable.Range(0, list.Count).Select(Function(r) String.Join(",", Enumerable.Range(0, columns).Select(Function(c) Convert.ToString(g(r, c))))).ToArray()
+                  End Function)
+    End Function
+
+    ''' <summary>Runs action, which shows a message box; returns the message and closes the box.</summary>
+    Public Function Message(action As Action(Of T)) As String
+        Dim running = Form.BeginInvoke(action, Form)
+        Dim box = WaitFor(Function() OpenForms().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible))
+        Dim text = CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))
+        box.Invoke(New Action(AddressOf box.Close))
+        Form.EndInvoke(running)
+        Return text
+    End Function
+
+    ''' <summary>Runs action on the UI thread; true when the program has ended within 10 seconds.</summary>
+    Public Function Ends(action As Action(Of T)) As Boolean
+        Form.BeginInvoke(action, Form)
+        Return uiThread.Join(10000)
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If uiThread.IsAlive Then Form.BeginInvoke(New Action(AddressOf Form.Close))
+        uiThread.Join(10000)
+    End Sub
+
+    Private Shared Function OpenForms() As Form()
+        Try
+            Return Application.OpenForms.Cast(Of Form)().ToArray()
+        Catch ex As InvalidOperationException
+            Return {}
+        End Try
+    End Function
+
+    Private Shared Function WaitFor(Of R As Class)(find As Func(Of R)) As R
+        For i = 1 To 400
+            Dim found = find()
+            If found IsNot Nothing Then Return found
+            Thread.Sleep(50)
+        Next
+        Throw New TimeoutException(GetType(R).Name & " did not appear")
+    End Function
+
+End Class
+
+''' <summary>testdb read and set up directly, with the programs' own connection string.</summary>
+Public Module TestDb
+
+    Public Function Query(sql As String, ParamArray values As Object()) As DataTable
+        Using cn As New SqlConnection("data source=localhost;initial catalog=testdb;integrated security=true"),
+              da As New SqlDataAdapter(sql, cn)
+            For i = 0 To values.Length - 1
+                da.SelectCommand.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            Dim table As New DataTable
+            da.Fill(table)
+            Return table
+        End Using
+    End Function
+
+End Module
