@@ -1,5 +1,6 @@
 Imports System.Data.SqlClient
 Imports System.Reflection
+Imports System.Runtime.ExceptionServices
 Imports System.Threading
 
 ''' <summary>
@@ -17,14 +18,18 @@ Public NotInheritable Class Running(Of T As Form)
         uiThread = New Thread(Sub() entry.Invoke(Nothing, If(entry.GetParameters().Length = 0, Nothing, {New String() {}})))
         uiThread.SetApartmentState(ApartmentState.STA)
         uiThread.Start()
-        Form = WaitFor(Function() OpenForms().OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso f.IsHandleCreated))
-        ' Queued behind the UI thread's own work, so its Load handler has run when this returns.
-        Ui(Function(f) f.Text)
+        ' Mono's Form sets is_loaded once its Load handlers have run.
+        Dim loaded = GetType(Form).GetField("is_loaded", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Form = WaitFor(Function() OpenForms().OfType(Of T)().FirstOrDefault(Function(f) CBool(loaded.GetValue(f))))
     End Sub
 
     ''' <summary>Runs action on the program's UI thread; its exception comes back here.</summary>
     Public Sub Ui(action As Action(Of T))
-        Form.Invoke(action, Form)
+        Try
+            Form.Invoke(action, Form)
+        Catch ex As TargetInvocationException
+            ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+        End Try
     End Sub
 
     Public Function Ui(Of R)(read As Func(Of T, R)) As R

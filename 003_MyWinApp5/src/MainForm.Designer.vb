@@ -78,7 +78,6 @@ Partial Class MainForm
         Me.grdCompany.Name = "grdCompany"
         Me.grdCompany.Size = New System.Drawing.Size(464, 216)
         Me.grdCompany.TabIndex = 28
-        Me.grdCompany.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.dgtsCompany, Me.dgtsCustomer})
         '
         'dgtsCompany
         '
@@ -117,6 +116,7 @@ Partial Class MainForm
         Me.dgtsCustomer.GridColumnStyles.AddRange(New System.Windows.Forms.DataGridColumnStyle() {Me.dgtcCustomerNo, Me.dgtcCustomerName, Me.dgtcAddress, Me.dgtcPhone, Me.dgtcCompany})
         Me.dgtsCustomer.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.dgtsCustomer.MappingName = "顧客"
+        Me.grdCompany.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.dgtsCompany, Me.dgtsCustomer})
         '
         'dgtcCustomerNo
         '

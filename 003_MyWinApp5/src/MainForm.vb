@@ -77,10 +77,9 @@ Public Class MainForm
 
         ds.Relations.Add(rel)
 
-        grdCompany.DataSource = ds
         ' "会社" must match the company table style's MappingName, or the designer columns are not
         ' used.
-        grdCompany.DataMember = "会社"
+        grdCompany.SetDataBinding(ds, "会社")
 
     End Sub
 

@@ -264,7 +264,11 @@ Class TdsSession
             If index > 1 Then values(name) = value
             index += 1
         End While
+        ' As on SQL Server, SET options inside sp_executesql end with it.
+        Dim sessionModes = {fmtOnly, browse}
         Execute(sql, values)
+        fmtOnly = sessionModes(0)
+        browse = sessionModes(1)
     End Sub
 
     Private Shared Function ReadValue(r As BinaryReader) As Object

@@ -1,0 +1,57 @@
+Imports MyWinApp5
+
+Public Class MyWinApp5Tests
+
+    Friend Shared Function Lines(table As DataTable) As String()
+        Return table.Rows.Cast(Of DataRow)().Select(Function(row) String.Join(",", row.ItemArray)).ToArray()
+    End Function
+
+    Friend Shared Function Companies() As String()
+        Return Lines(Query("SELECT 会社番号,会社名,社員数 FROM 会社 ORDER BY 会社番号"))
+    End Function
+
+    Friend Shared Function CustomersOf(company As Integer) As String()
+        Return Lines(Query("SELECT 顧客番号,顧客名,住所,電話番号,会社番号 FROM 顧客 WHERE 会社番号 = @p0 ORDER BY 顧客番号", company))
+    End Function
+
+    <Fact>
+    Public Sub StartOpensTheWindow()
+        Using app As New Running(Of MainForm)
+            Assert.Equal("複数テーブルのレコードを照会", app.Ui(Function(f) f.Text))
+            Assert.Equal("会社＆顧客テーブル （更新不可）", app.Ui(Function(f) f.GroupBox2.Text))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SelectShowsCompaniesThatNavigateToTheirCustomers()
+        Using app As New Running(Of MainForm)
+            app.Ui(Sub(f) f.btnSelect.PerformClick())
+            Assert.Equal(Companies(), app.Rows(Function(f) f.grdCompany))
+            app.Ui(Sub(f) f.grdCompany.NavigateTo(1, "FK_顧客_会社"))
+            Assert.Equal(CustomersOf(2), app.Rows(Function(f) f.grdCompany))
+            app.Ui(Sub(f) f.grdCompany.NavigateBack())
+            Assert.Equal(Companies(), app.Rows(Function(f) f.grdCompany))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SecondSelectShowsTheCompaniesAgain()
+        Using app As New Running(Of MainForm)
+            app.Ui(Sub(f)
+                       f.btnSelect.PerformClick()
+                       f.btnSelect.PerformClick()
+                   End Sub)
+            Assert.Equal(Companies(), app.Rows(Function(f) f.grdCompany))
+            app.Ui(Sub(f) f.grdCompany.NavigateTo(2, "FK_顧客_会社"))
+            Assert.Equal(CustomersOf(3), app.Rows(Function(f) f.grdCompany))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EndButtonEndsTheProgram()
+        Using app As New Running(Of MainForm)
+            Assert.True(app.Ends(Sub(f) f.btnEnd.PerformClick()))
+        End Using
+    End Sub
+
+End Class
