@@ -57,9 +57,11 @@ Public Class MyWinApp3Tests
                        customers.EndCurrentEdit()
                    End Sub)
             Assert.Equal("データの更新が完了しました。", app.Message(Sub(f) f.btnUpdate.PerformClick()))
+            app.Ui(Sub(f) f.btnSelect.PerformClick())
+            Assert.Equal(MyWinApp5Tests.CustomersOf(30), app.Rows(Function(f) f.grdCustomer))
         End Using
         Assert.Equal({"30,更新後,25"}, MyWinApp5Tests.Lines(Query("SELECT 会社番号,会社名,社員数 FROM 会社 WHERE 会社番号 = 30")))
-        Assert.Equal({"930,新住所", "932,丙"}, MyWinApp5Tests.Lines(Query("SELECT 顧客番号,COALESCE(住所,顧客名) FROM 顧客 WHERE 顧客番号 >= 930 ORDER BY 顧客番号")))
+        Assert.Equal({"930,新住所", "932,丙"}, MyWinApp5Tests.Lines(Query("SELECT 顧客番号,COALESCE(住所,顧客名) FROM 顧客 WHERE 顧客番号 BETWEEN 930 AND 939 ORDER BY 顧客番号")))
     End Sub
 
     <Fact>

@@ -42,7 +42,9 @@ Public NotInheritable Class Running(Of T As Form)
                       Dim g = grid(f)
                       Dim list = CType(g.BindingContext(g.DataSource, g.DataMember), CurrencyManager)
                       Dim columns = g.TableStyles(CType(list.List, DataView).Table.TableName).GridColumnStyles.Count
-                      Return Enumerable.Range(0, list.Count).Select(Function(r) String.Join(",", Enumerable.Range(0, columns).Select(Function(c) Convert.ToString(g(r, c))))).ToArray()
+                      ' The rows that Mono's DataGrid lays out, which can fall behind its list.
+                      Dim laidOut = CType(GetType(DataGrid).GetField("rows", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(g), Array).Length
+                      Return Enumerable.Range(0, Math.Min(list.Count, laidOut)).Select(Function(r) String.Join(",", Enumerable.Range(0, columns).Select(Function(c) Convert.ToString(g(r, c))))).ToArray()
                   End Function)
     End Function
 

@@ -61,6 +61,8 @@ Public Class MainForm
         ' Must match the table name given to Fill and the table style MappingName, or the
         ' designer column layout is not applied.
         grdCompany.SetDataBinding(ds, "結合")
+        ' Under Mono a read-only grid is not told of the rows that Fill loads after a Clear.
+        CType(BindingContext(ds, "結合"), CurrencyManager).Refresh()
 
     End Sub
 

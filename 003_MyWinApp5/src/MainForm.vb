@@ -80,6 +80,8 @@ Public Class MainForm
         ' "会社" must match the company table style's MappingName, or the designer columns are not
         ' used.
         grdCompany.SetDataBinding(ds, "会社")
+        ' Under Mono a read-only grid is not told of the rows that Fill loads after a Clear.
+        CType(BindingContext(ds, "会社"), CurrencyManager).Refresh()
 
     End Sub
 

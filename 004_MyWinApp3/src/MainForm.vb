@@ -87,10 +87,9 @@ Public Class MainForm
             Me.txtEmpNumber.DataBindings.Add("Text", ds, "会社.社員数")
 
             '子テーブル (顧客テーブル) との連結
-            grdCustomer.DataSource = ds
             ' Must match dgtsCustomer.MappingName, or the grid ignores that style and 会社番号 becomes
             ' editable.
-            grdCustomer.DataMember = "顧客"
+            grdCustomer.SetDataBinding(ds, "顧客")
 
             '照会結果を表示後、更新ボタンを表示
             btnUpdate.Visible = True

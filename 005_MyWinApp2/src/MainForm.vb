@@ -71,10 +71,9 @@ Partial Public Class MainForm
         '   データセット内では、データはテーブル毎に格納されています。
         '   DataMemberには、テーブル名を設定します
         '----------------------------------------------------------------------------
-        grdCustomer.DataSource = ds
         ' This must equal the table name given to Fill and the designer's table style MappingName,
         ' or the column headers and widths are not applied.
-        grdCustomer.DataMember = "顧客"
+        grdCustomer.SetDataBinding(ds, "顧客")
 
         '   データを照会したら更新処理は可能になります
         btnUpdate.Visible = True

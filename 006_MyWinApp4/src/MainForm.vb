@@ -80,14 +80,15 @@ Public Class MainForm
         ds.Relations.Add(drCompanyCustomer)
 
         'DataGridにDataSetオブジェクトを関連付け（会社数分の情報)
-        Me.grdCompany.DataSource = ds
-        Me.grdCompany.DataMember = "会社"
+        Me.grdCompany.SetDataBinding(ds, "会社")
 
         '会社数分の情報に対応した顧客数分の情報を一覧表生成
-        Me.grdCustomer.DataSource = ds
         ' The path is the parent table, then the relation name, so this grid shows only the
         ' customers of the company selected in grdCompany. Both names must match those above.
-        Me.grdCustomer.DataMember = "会社.FK_顧客_会社"
+        Me.grdCustomer.SetDataBinding(ds, "会社.FK_顧客_会社")
+        ' Under Mono a read-only grid is not told of the rows that Fill loads after a Clear;
+        ' the refresh also moves grdCustomer to the customers of the first company.
+        CType(Me.BindingContext(ds, "会社"), CurrencyManager).Refresh()
 
     End Sub
 
