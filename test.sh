@@ -16,7 +16,7 @@ if [ -n "$need" ]; then
   DEBIAN_FRONTEND=noninteractive $sudo apt-get install -y -q --no-install-recommends $need
 fi
 dotnet build MyWinApps.slnx -nologo -v q
-pkill -f SqlServerStandIn.exe || true
+pkill -f SqlServerStandIn.exe && while pgrep -f SqlServerStandIn.exe >/dev/null; do sleep 0.1; done
 data=$(mktemp -d)
 trap 'pkill -f SqlServerStandIn.exe; rm -rf "$data"' EXIT
 stubs/start-standin.sh "$data"

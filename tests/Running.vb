@@ -12,10 +12,18 @@ Public NotInheritable Class Running(Of T As Form)
 
     Public ReadOnly Form As T
     Private ReadOnly uiThread As Thread
+    ' What ended the program other than its own way out, if anything did.
+    Private crash As Exception
 
     Public Sub New()
         Dim entry = GetType(T).Assembly.EntryPoint
-        uiThread = New Thread(Sub() entry.Invoke(Nothing, If(entry.GetParameters().Length = 0, Nothing, {New String() {}})))
+        uiThread = New Thread(Sub()
+                                  Try
+                                      entry.Invoke(Nothing, If(entry.GetParameters().Length = 0, Nothing, {New String() {}}))
+                                  Catch ex As TargetInvocationException
+                                      crash = ex.InnerException
+                                  End Try
+                              End Sub)
         uiThread.SetApartmentState(ApartmentState.STA)
         uiThread.Start()
         ' Mono's Form sets is_loaded once its Load handlers have run.
@@ -58,10 +66,11 @@ Public NotInheritable Class Running(Of T As Form)
         Return text
     End Function
 
-    ''' <summary>Runs action on the UI thread; true when the program has ended within 10 seconds.</summary>
+    ''' <summary>Runs action on the UI thread; true when the program has ended within 10 seconds,
+    ''' and not by an exception.</summary>
     Public Function Ends(action As Action(Of T)) As Boolean
         Form.BeginInvoke(action, Form)
-        Return uiThread.Join(10000)
+        Return uiThread.Join(10000) AndAlso crash Is Nothing
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -41,6 +41,10 @@ Module Program
             Using cmd As New SqliteCommand("PRAGMA foreign_keys = ON; PRAGMA busy_timeout = 5000;", cn)
                 cmd.ExecuteNonQuery()
                 If script IsNot Nothing Then
+                    ' STRICT tables refuse a value of the wrong type, as SQL Server does; they take
+                    ' only base type names.
+                    script = Regex.Replace(script, "\bn?varchar\s*\(\s*\d+\s*\)", "text", RegexOptions.IgnoreCase)
+                    script = Regex.Replace(script, "(\bCREATE\s+TABLE\b[^;]*\))\s*;", "$1 STRICT;", RegexOptions.IgnoreCase)
                     cmd.CommandText = ToSqlite(script)
                     cmd.ExecuteNonQuery()
                 End If
