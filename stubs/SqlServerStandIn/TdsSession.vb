@@ -9,7 +9,7 @@ Imports Mono.Data.Sqlite
 
 Class TdsSession
 
-    ' Latin1_General_CI_AS, for the login and every string column.
+    ' SQL_Latin1_General_CP1_CI_AS (code page 1252), for the login and every string column.
     Private Shared ReadOnly Collation As Byte() = {&H9, &H4, &HD0, &H0, &H34}
     ' SqlClient wraps schema queries in these; the text between them goes to SQLite.
     Private Shared ReadOnly SetOption As New Regex("\bSET\s+(FMTONLY|NO_BROWSETABLE)\s+(ON|OFF)\b;?", RegexOptions.IgnoreCase)
