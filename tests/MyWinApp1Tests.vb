@@ -15,7 +15,7 @@ Public Class MyWinApp1Tests
     End Function
 
     Private Shared Function Customer(no As Integer) As String
-        Return String.Join(",", Query("SELECT 顧客番号,顧客名,住所,電話番号,会社番号 FROM 顧客 WHERE 顧客番号 = @p0", no).Rows.Cast(Of DataRow)().SelectMany(Function(row) row.ItemArray))
+        Return String.Concat(Lines("SELECT 顧客番号,顧客名,住所,電話番号,会社番号 FROM 顧客 WHERE 顧客番号 = @p0", no))
     End Function
 
     Private Shared Sub Add(no As Integer)

@@ -3,7 +3,7 @@ Imports MyWinApp2
 Public Class MyWinApp2Tests
 
     Private Shared Function Customers() As String()
-        Return MyWinApp5Tests.Lines(Query("SELECT 顧客番号,顧客名,住所,電話番号,会社番号 FROM 顧客"))
+        Return Lines("SELECT 顧客番号,顧客名,住所,電話番号,会社番号 FROM 顧客")
     End Function
 
     <Fact>
@@ -47,7 +47,7 @@ Public Class MyWinApp2Tests
                                                                f.btnUpdate.PerformClick()
                                                            End Sub))
         End Using
-        Assert.Equal({"940,変更後", "942,追加"}, MyWinApp5Tests.Lines(Query("SELECT 顧客番号,顧客名 FROM 顧客 WHERE 顧客番号 >= 940 ORDER BY 顧客番号")))
+        Assert.Equal({"940,変更後", "942,追加"}, Lines("SELECT 顧客番号,顧客名 FROM 顧客 WHERE 顧客番号 >= 940 ORDER BY 顧客番号"))
     End Sub
 
     <Fact>

@@ -21,7 +21,7 @@ Public Class MyWinApp3Tests
         Using app As New Running(Of MainForm)
             app.Ui(Sub(f) Lookup(f, "2"))
             Assert.Equal({"2", company(0).ToString(), company(1).ToString()}, app.Ui(Function(f) {f.txtCompanyNo.Text, f.txtCompanyName.Text, f.txtEmpNumber.Text}))
-            Assert.Equal(MyWinApp5Tests.CustomersOf(2), app.Rows(Function(f) f.grdCustomer))
+            Assert.Equal(CustomersOf(2), app.Rows(Function(f) f.grdCustomer))
             Assert.True(app.Ui(Function(f) f.grdCustomer.TableStyles("顧客").GridColumnStyles("会社番号").ReadOnly))
             Assert.True(app.Ui(Function(f) f.btnUpdate.Visible AndAlso f.txtCompanyNo.ReadOnly))
         End Using
@@ -58,10 +58,10 @@ Public Class MyWinApp3Tests
                    End Sub)
             Assert.Equal("データの更新が完了しました。", app.Message(Sub(f) f.btnUpdate.PerformClick()))
             app.Ui(Sub(f) f.btnSelect.PerformClick())
-            Assert.Equal(MyWinApp5Tests.CustomersOf(30), app.Rows(Function(f) f.grdCustomer))
+            Assert.Equal(CustomersOf(30), app.Rows(Function(f) f.grdCustomer))
         End Using
-        Assert.Equal({"30,更新後,25"}, MyWinApp5Tests.Lines(Query("SELECT 会社番号,会社名,社員数 FROM 会社 WHERE 会社番号 = 30")))
-        Assert.Equal({"930,新住所", "932,丙"}, MyWinApp5Tests.Lines(Query("SELECT 顧客番号,COALESCE(住所,顧客名) FROM 顧客 WHERE 顧客番号 BETWEEN 930 AND 939 ORDER BY 顧客番号")))
+        Assert.Equal({"30,更新後,25"}, Lines("SELECT 会社番号,会社名,社員数 FROM 会社 WHERE 会社番号 = 30"))
+        Assert.Equal({"930,新住所", "932,丙"}, Lines("SELECT 顧客番号,COALESCE(住所,顧客名) FROM 顧客 WHERE 顧客番号 BETWEEN 930 AND 939 ORDER BY 顧客番号"))
     End Sub
 
     <Fact>

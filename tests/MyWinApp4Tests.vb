@@ -14,10 +14,10 @@ Public Class MyWinApp4Tests
     Public Sub CustomerGridFollowsTheSelectedCompany()
         Using app As New Running(Of MainForm)
             app.Ui(Sub(f) f.btnSelect.PerformClick())
-            Assert.Equal(MyWinApp5Tests.Companies(), app.Rows(Function(f) f.grdCompany))
-            Assert.Equal(MyWinApp5Tests.CustomersOf(1), app.Rows(Function(f) f.grdCustomer))
+            Assert.Equal(Companies(), app.Rows(Function(f) f.grdCompany))
+            Assert.Equal(CustomersOf(1), app.Rows(Function(f) f.grdCustomer))
             app.Ui(Sub(f) f.grdCompany.CurrentRowIndex = 2)
-            Assert.Equal(MyWinApp5Tests.CustomersOf(3), app.Rows(Function(f) f.grdCustomer))
+            Assert.Equal(CustomersOf(3), app.Rows(Function(f) f.grdCustomer))
         End Using
     End Sub
 
@@ -29,8 +29,8 @@ Public Class MyWinApp4Tests
                        f.grdCompany.CurrentRowIndex = 1
                        f.btnSelect.PerformClick()
                    End Sub)
-            Assert.Equal(MyWinApp5Tests.Companies(), app.Rows(Function(f) f.grdCompany))
-            Assert.Equal(MyWinApp5Tests.CustomersOf(1), app.Rows(Function(f) f.grdCustomer))
+            Assert.Equal(Companies(), app.Rows(Function(f) f.grdCompany))
+            Assert.Equal(CustomersOf(1), app.Rows(Function(f) f.grdCustomer))
         End Using
     End Sub
 

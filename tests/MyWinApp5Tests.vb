@@ -2,18 +2,6 @@ Imports MyWinApp5
 
 Public Class MyWinApp5Tests
 
-    Friend Shared Function Lines(table As DataTable) As String()
-        Return table.Rows.Cast(Of DataRow)().Select(Function(row) String.Join(",", row.ItemArray)).ToArray()
-    End Function
-
-    Friend Shared Function Companies() As String()
-        Return Lines(Query("SELECT 会社番号,会社名,社員数 FROM 会社 ORDER BY 会社番号"))
-    End Function
-
-    Friend Shared Function CustomersOf(company As Integer) As String()
-        Return Lines(Query("SELECT 顧客番号,顧客名,住所,電話番号,会社番号 FROM 顧客 WHERE 会社番号 = @p0 ORDER BY 顧客番号", company))
-    End Function
-
     <Fact>
     Public Sub StartOpensTheWindow()
         Using app As New Running(Of MainForm)

@@ -3,8 +3,7 @@ Imports MyWinApp6
 Public Class MyWinApp6Tests
 
     Private Shared Function Joined(from As Integer, [to] As Integer) As String()
-        Return Query("SELECT 顧客.顧客番号,顧客.顧客名,会社.会社番号,会社.会社名 FROM 会社 INNER JOIN 顧客 ON 会社.会社番号 = 顧客.会社番号 WHERE 顧客.顧客番号 BETWEEN @p0 AND @p1 ORDER BY 顧客.顧客番号", from, [to]).
-            Rows.Cast(Of DataRow)().Select(Function(row) String.Join(",", row.ItemArray)).ToArray()
+        Return Lines("SELECT 顧客.顧客番号,顧客.顧客名,会社.会社番号,会社.会社名 FROM 会社 INNER JOIN 顧客 ON 会社.会社番号 = 顧客.会社番号 WHERE 顧客.顧客番号 BETWEEN @p0 AND @p1 ORDER BY 顧客.顧客番号", from, [to])
     End Function
 
     Private Shared Function Search(app As Running(Of MainForm), from As String, [to] As String) As String()

@@ -112,4 +112,17 @@ Public Module TestDb
         End Using
     End Function
 
+    ' A line per row, its values joined by commas.
+    Public Function Lines(sql As String, ParamArray values As Object()) As String()
+        Return Query(sql, values).Rows.Cast(Of DataRow)().Select(Function(row) String.Join(",", row.ItemArray)).ToArray()
+    End Function
+
+    Public Function Companies() As String()
+        Return Lines("SELECT 会社番号,会社名,社員数 FROM 会社 ORDER BY 会社番号")
+    End Function
+
+    Public Function CustomersOf(company As Integer) As String()
+        Return Lines("SELECT 顧客番号,顧客名,住所,電話番号,会社番号 FROM 顧客 WHERE 会社番号 = @p0 ORDER BY 顧客番号", company)
+    End Function
+
 End Module
