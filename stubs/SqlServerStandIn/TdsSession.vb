@@ -153,12 +153,12 @@ Class TdsSession
 
     Private Sub Login(message As Byte())
         database = Encoding.Unicode.GetString(message, BitConverter.ToUInt16(message, 68), BitConverter.ToUInt16(message, 70) * 2)
-        Dim sspiAt = BitConverter.ToUInt16(message, 78)
         If BitConverter.ToUInt16(message, 80) = 0 Then
             LoggedIn()
             Return
         End If
-        Dim ntlm = sspiAt
+        ' The NTLM message inside the SPNEGO token that starts at ibSSPI.
+        Dim ntlm = BitConverter.ToUInt16(message, 78)
         While Encoding.ASCII.GetString(message, ntlm, 8) <> "NTLMSSP" & vbNullChar
             ntlm += 1
         End While
