@@ -10,34 +10,47 @@ Public Class MyWinApp5Tests
         End Using
     End Sub
 
-    ''' <summary>The customers that the grid's relation path 会社.FK_顧客_会社 gives for one company
-    ''' row: what navigating that row shows. (Mono's DataGrid draws no relation links for a table
-    ''' style with columns, and its NavigateTo fails when the child table has a style.)</summary>
-    Private Shared Function Navigated(f As MainForm, companyRow As Integer) As String()
-        f.BindingContext(f.grdCompany.DataSource, "会社").Position = companyRow
-        Dim customers = CType(f.BindingContext(f.grdCompany.DataSource, "会社.FK_顧客_会社"), CurrencyManager)
-        Return customers.List.Cast(Of DataRowView)().Select(Function(row) String.Join(",", row.Row.ItemArray)).ToArray()
-    End Function
+    ''' <summary>Opens company row r to its customers as the grid's link FK_顧客_会社 does.</summary>
+    Private Shared Sub Open(f As MainForm, companyRow As Integer)
+        f.grdCompany.CurrentRowIndex = companyRow
+        f.grdCompany.NavigateTo(companyRow, "FK_顧客_会社")
+    End Sub
 
     <Fact>
-    Public Sub SelectShowsCompaniesRelatedToTheirCustomers()
+    Public Sub SelectShowsCompaniesThatOpenToTheirCustomers()
         Using app As New Running(Of MainForm)
             app.Ui(Sub(f) f.btnSelect.PerformClick())
             Assert.Equal(Companies(), app.Rows(Function(f) f.grdCompany))
-            Assert.True(app.Ui(Function(f) f.grdCompany.AllowNavigation))
-            Assert.Equal(CustomersOf(2), app.Ui(Function(f) Navigated(f, 1)))
+            ' Expanding a row makes room for its link: the company style knows the relation.
+            Assert.True(app.Ui(Function(f)
+                                   Dim below = f.grdCompany.GetCellBounds(2, 0).Y
+                                   f.grdCompany.Expand(1)
+                                   Return f.grdCompany.GetCellBounds(2, 0).Y > below
+                               End Function))
+            app.Ui(Sub(f) Open(f, 1))
+            Assert.Equal(CustomersOf(2), app.Rows(Function(f) f.grdCompany))
+            ' Under dgtsCustomer: its columns' widths.
+            Assert.Equal(app.Ui(Function(f) f.dgtsCustomer.GridColumnStyles.Cast(Of DataGridColumnStyle)().Select(Function(c) c.Width).ToArray()),
+                         app.Ui(Function(f) Enumerable.Range(0, 5).Select(Function(c) f.grdCompany.GetCellBounds(0, c).Width).ToArray()))
         End Using
     End Sub
 
     <Fact>
-    Public Sub SecondSelectShowsTheCompaniesAgain()
+    Public Sub SelectAgainFromEitherViewShowsTheCompanies()
         Using app As New Running(Of MainForm)
             app.Ui(Sub(f)
                        f.btnSelect.PerformClick()
+                       Open(f, 1)
+                       f.grdCompany.NavigateBack()
                        f.btnSelect.PerformClick()
                    End Sub)
             Assert.Equal(Companies(), app.Rows(Function(f) f.grdCompany))
-            Assert.Equal(CustomersOf(3), app.Ui(Function(f) Navigated(f, 2)))
+            app.Ui(Sub(f) Open(f, 2))
+            Assert.Equal(CustomersOf(3), app.Rows(Function(f) f.grdCompany))
+            app.Ui(Sub(f) f.btnSelect.PerformClick())
+            Assert.Equal(Companies(), app.Rows(Function(f) f.grdCompany))
+            app.Ui(Sub(f) Open(f, 1))
+            Assert.Equal(CustomersOf(2), app.Rows(Function(f) f.grdCompany))
         End Using
     End Sub
 

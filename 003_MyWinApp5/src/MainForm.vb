@@ -44,6 +44,11 @@ Public Class MainForm
     ByVal e As System.EventArgs) _
     Handles btnSelect.Click
 
+        ' Mono's SetDataBinding keeps the navigation stack: back to the companies first.
+        grdCompany.NavigateBack()
+        ' Mono's read-only DataGrid breaks when Fill refills its table: it shows the bare DataSet.
+        grdCompany.TableStyles.Remove(dgtsCompany)
+        grdCompany.SetDataBinding(ds, "")
         ' Removes the rows from both tables so that refilling replaces them rather than appending.
         ds.Clear()
 
@@ -80,8 +85,23 @@ Public Class MainForm
         ' "会社" must match the company table style's MappingName, or the designer columns are not
         ' used.
         grdCompany.SetDataBinding(ds, "会社")
-        ' Under Mono a read-only grid is not told of the rows that Fill loads after a Clear.
-        CType(BindingContext(ds, "会社"), CurrencyManager).Refresh()
+        ' Mono's DataGrid reads a styled table's relations only when its TableStyles refresh.
+        grdCompany.TableStyles.AddRange(New DataGridTableStyle() {dgtsCompany})
+
+    End Sub
+
+    Private Sub grdCompany_DataSourceChanged( _
+    ByVal sender As System.Object, _
+    ByVal e As System.EventArgs) _
+    Handles grdCompany.DataSourceChanged
+
+        ' Mono's NavigateTo fails when the child table has a style: dgtsCustomer joins after it.
+        If grdCompany.DataMember.IndexOf(".") < 0 Then
+            If grdCompany.TableStyles.Contains(dgtsCustomer) Then _
+              grdCompany.TableStyles.Remove(dgtsCustomer)
+        ElseIf Not grdCompany.TableStyles.Contains(dgtsCustomer) Then
+            grdCompany.TableStyles.Add(dgtsCustomer)
+        End If
 
     End Sub
 
