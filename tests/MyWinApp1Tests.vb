@@ -59,10 +59,27 @@ Public Class MyWinApp1Tests
     End Sub
 
     <Fact>
-    Public Sub InsertOfExistingNumberRaisesSqlException()
+    Public Sub SelectShowsNullColumnsAsEmptyBoxes()
+        Query("INSERT INTO 顧客 (顧客番号,顧客名) VALUES (@p0,'名前だけ')", 905)
+        Using app As New Running(Of MainForm)
+            app.Ui(Sub(f)
+                       Fill(f, "905", "a", "b", "c", "2")
+                       f.btnSelect.PerformClick()
+                   End Sub)
+            Assert.Equal("905,名前だけ,,,", Boxes(app))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub InsertOfExistingNumberRaisesSqlExceptionAndLeavesTheConnectionClosed()
         Using app As New Running(Of MainForm)
             app.Ui(Sub(f) Fill(f, "1", "重複", "住所", "電話", "1"))
             Assert.Throws(Of SqlException)(Sub() app.Ui(Sub(f) f.btnInsert.PerformClick()))
+            app.Ui(Sub(f)
+                       Fill(f, "5")
+                       f.btnSelect.PerformClick()
+                   End Sub)
+            Assert.Equal(Customer(5), Boxes(app))
         End Using
     End Sub
 

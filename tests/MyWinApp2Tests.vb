@@ -51,6 +51,21 @@ Public Class MyWinApp2Tests
     End Sub
 
     <Fact>
+    Public Sub UpdateSavesTheEditOfTheCurrentRow()
+        Using app As New Running(Of MainForm)
+            app.Ui(Sub(f) f.btnSelect.PerformClick())
+            Dim row = Array.FindIndex(app.Rows(Function(f) f.grdCustomer), Function(line) line.StartsWith("9,"))
+            ' Clicked while that row is still being edited.
+            app.Ui(Sub(f)
+                       f.grdCustomer.CurrentRowIndex = row
+                       f.grdCustomer(row, 3) = "022-000-0009"
+                   End Sub)
+            app.Message(Sub(f) f.btnUpdate.PerformClick())
+        End Using
+        Assert.Equal({"022-000-0009"}, Lines("SELECT 電話番号 FROM 顧客 WHERE 顧客番号 = 9"))
+    End Sub
+
+    <Fact>
     Public Sub EndButtonEndsTheProgram()
         Using app As New Running(Of MainForm)
             Assert.True(app.Ends(Sub(f) f.btnEnd.PerformClick()))

@@ -47,23 +47,26 @@ Public Class MainForm
 
         '*** SQL文の実行
         cn.Open()
-        Dim dr As SqlDataReader
-        dr = cmd.ExecuteReader()
-        ' Only the first matching row is read. A NULL column makes the String conversion below
-        ' throw.
-        If dr.HasRows = True Then           '対象データが存在する場合
-            '*** レコードを読み込んで各テキストボックスに表示
-            dr.Read()
-            txtCustomerName.Text = CType(dr("顧客名"), String)
-            txtAddress.Text = CType(dr("住所"), String)
-            txtPhone.Text = CType(dr("電話番号"), String)
-            txtCompany.Text = CType(dr("会社番号"), String)
-        Else                                '対象データが存在しない場合
-            '*** メッセージを表示
-            MessageBox.Show("該当するデータがありません。")
-        End If
-        dr.Close()
-        cn.Close()
+        Try
+            Dim dr As SqlDataReader
+            dr = cmd.ExecuteReader()
+            ' Only the first matching row is read. A NULL column shows as an empty box.
+            If dr.HasRows = True Then           '対象データが存在する場合
+                '*** レコードを読み込んで各テキストボックスに表示
+                dr.Read()
+                txtCustomerName.Text = dr("顧客名").ToString()
+                txtAddress.Text = dr("住所").ToString()
+                txtPhone.Text = dr("電話番号").ToString()
+                txtCompany.Text = dr("会社番号").ToString()
+            Else                                '対象データが存在しない場合
+                '*** メッセージを表示
+                MessageBox.Show("該当するデータがありません。")
+            End If
+            dr.Close()
+        Finally
+            ' Closing the connection also closes a reader left open by an exception.
+            cn.Close()
+        End Try
     End Sub
 
     '*** 登録ボタンのクリックイベントプロシージャ
@@ -99,12 +102,15 @@ Public Class MainForm
             "WHERE 顧客番号 = @CustomerNo"
 
         'SQL文（変更）を実行
-        ExecuteDBUpdate(sSql, _
+        If ExecuteDBUpdate(sSql, _
             New SqlParameter("@CustomerName", txtCustomerName.Text), _
             New SqlParameter("@Address", txtAddress.Text), _
             New SqlParameter("@Phone", txtPhone.Text), _
             New SqlParameter("@Company", txtCompany.Text), _
-            New SqlParameter("@CustomerNo", txtCustomerNo.Text))
+            New SqlParameter("@CustomerNo", txtCustomerNo.Text)) = 0 Then
+            MessageBox.Show("該当するデータがありません。")
+            Return
+        End If
 
         '*** メッセージを表示
         MessageBox.Show("データの変更が完了しました。")
@@ -118,14 +124,17 @@ Public Class MainForm
                 "WHERE 顧客番号 = @CustomerNo"
 
         'SQL文（削除）を実行
-        ExecuteDBUpdate(sSql, New SqlParameter("@CustomerNo", txtCustomerNo.Text))
+        If ExecuteDBUpdate(sSql, New SqlParameter("@CustomerNo", txtCustomerNo.Text)) = 0 Then
+            MessageBox.Show("該当するデータがありません。")
+            Return
+        End If
 
         '*** メッセージを表示
         MessageBox.Show("データの削除が完了しました。")
     End Sub
 
-    '*** 登録、変更、削除を実行するプロシージャ(引数:実行するSQL文、パラメータ)
-    Private Sub ExecuteDBUpdate(ByVal sSql As String, ByVal ParamArray params() As SqlParameter)
+    '*** 登録、変更、削除を実行するプロシージャ(引数:実行するSQL文、パラメータ、戻り値:対象件数)
+    Private Function ExecuteDBUpdate(ByVal sSql As String, ByVal ParamArray params() As SqlParameter) As Integer
         'SqlCommandオブジェクトの生成
         Dim cmd As New SqlCommand()
         cmd.Connection = cn
@@ -136,11 +145,12 @@ Public Class MainForm
 
         ' The connection must be closed on entry, or Open throws.
         cn.Open()
-        ' The affected row count is ignored, so an update or delete whose customer number
-        ' matches no row still shows the completion message.
-        cmd.ExecuteNonQuery()
-        cn.Close()
-    End Sub
+        Try
+            Return cmd.ExecuteNonQuery()
+        Finally
+            cn.Close()
+        End Try
+    End Function
 
     'クリアボタンのクリックイベントプロシージャ
     Private Sub btnClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear.Click

@@ -91,6 +91,9 @@ Partial Public Class MainForm
         '----------------------------------------------------------------------------
         Dim cmBuilder As New SqlClient.SqlCommandBuilder(da)
 
+        ' Ends the edit of the grid's current row, or Update does not see that row's change.
+        BindingContext(ds, "顧客").EndCurrentEdit()
+
         '----------------------------------------------------------------------------
         '   照会後に変更されたデータを更新系コマンドを用いて
         '   データソースに送信し、変更されたデータをデータソースに保存します
