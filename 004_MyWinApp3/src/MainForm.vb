@@ -36,7 +36,7 @@ Public Class MainForm
 
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
 
-        Dim customerNo As String = txtCompanyNo.Text
+        Dim companyNo As String = txtCompanyNo.Text
 
         'データセットをクリア
         ds.Clear()
@@ -50,7 +50,7 @@ Public Class MainForm
             ' The command is reused on every lookup; without clearing, a second @companyNo is
             ' added.
             .Parameters.Clear()
-            .Parameters.AddWithValue("@companyNo", customerNo)
+            .Parameters.AddWithValue("@companyNo", companyNo)
         End With
 
         '親テーブルに会社番号が存在していれば照会処理を実行
@@ -70,7 +70,7 @@ Public Class MainForm
                     "SELECT 顧客番号,顧客名,住所,電話番号,会社番号" & _
                     " FROM 顧客 WHERE 会社番号 = @companyNo"
                 .Parameters.Clear()
-                .Parameters.AddWithValue("@companyNo", customerNo)
+                .Parameters.AddWithValue("@companyNo", companyNo)
             End With
 
             daCustomer.SelectCommand = cmCustomer
