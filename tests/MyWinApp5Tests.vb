@@ -10,7 +10,7 @@ Public Class MyWinApp5Tests
         End Using
     End Sub
 
-    ''' <summary>Opens company row r to its customers as the grid's link FK_顧客_会社 does.</summary>
+    ''' <summary>Opens company row companyRow to its customers as the grid's link FK_顧客_会社 does.</summary>
     Private Shared Sub Open(f As MainForm, companyRow As Integer)
         f.grdCompany.CurrentRowIndex = companyRow
         f.grdCompany.NavigateTo(companyRow, "FK_顧客_会社")
