@@ -66,6 +66,30 @@ Public Class MyWinApp2Tests
     End Sub
 
     <Fact>
+    Public Sub SelectDropsWhatWasTypedIntoTheNewRowAndUpdateThenChangesNothing()
+        Dim before = Customers()
+        Using app As New Running(Of MainForm)
+            app.Ui(Sub(f)
+                       f.btnSelect.PerformClick()
+                       f.grdCustomer.Focus()
+                       f.grdCustomer.CurrentRowIndex = before.Length
+                   End Sub)
+            app.Type("10" & vbTab & "Kawa Jun")
+            ' A click on another row's name, then on 照会.
+            app.Ui(Sub(f)
+                       f.grdCustomer.CurrentCell = New DataGridCell(4, 1)
+                       f.btnSelect.Focus()
+                       f.btnSelect.PerformClick()
+                   End Sub)
+            app.Message(Sub(f)
+                            f.btnUpdate.Focus()
+                            f.btnUpdate.PerformClick()
+                        End Sub)
+        End Using
+        Assert.Equal(before, Customers())
+    End Sub
+
+    <Fact>
     Public Sub EndButtonEndsTheProgram()
         Using app As New Running(Of MainForm)
             Assert.True(app.Ends(Sub(f) f.btnEnd.PerformClick()))

@@ -65,6 +65,31 @@ Public Class MyWinApp3Tests
     End Sub
 
     <Fact>
+    Public Sub SelectDropsWhatWasTypedIntoTheNewRowAndUpdateThenChangesNothing()
+        Dim before = CustomersOf(3)
+        Using app As New Running(Of MainForm)
+            app.Ui(Sub(f)
+                       Lookup(f, "3")
+                       f.grdCustomer.Focus()
+                       f.grdCustomer.CurrentRowIndex = before.Length
+                   End Sub)
+            app.Type("10" & vbTab & "Kawa Jun")
+            ' A click on another row's name, then on 照会.
+            app.Ui(Sub(f)
+                       f.grdCustomer.CurrentCell = New DataGridCell(1, 1)
+                       f.btnSelect.Focus()
+                       f.btnSelect.PerformClick()
+                   End Sub)
+            app.Message(Sub(f)
+                            f.btnUpdate.Focus()
+                            f.btnUpdate.PerformClick()
+                        End Sub)
+        End Using
+        Assert.Equal(before, CustomersOf(3))
+        Assert.Empty(Lines("SELECT 顧客番号 FROM 顧客 WHERE 顧客番号 = 10"))
+    End Sub
+
+    <Fact>
     Public Sub EndButtonEndsTheProgram()
         Using app As New Running(Of MainForm)
             Assert.True(app.Ends(Sub(f) f.btnEnd.PerformClick()))

@@ -56,6 +56,20 @@ Public NotInheritable Class Running(Of T As Form)
                   End Function)
     End Function
 
+    ''' <summary>Types text into the focused control as Mono's X11 keyboard delivers each key: its
+    ''' WM_KEYDOWN, then its WM_CHAR to the same control, even when the key down moved the focus on
+    ''' (as Tab does in a grid).</summary>
+    Public Sub Type(text As String)
+        Dim wndProc = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Ui(Sub(f)
+               For Each key In text
+                   Dim focused = f.ActiveControl
+                   wndProc.Invoke(focused, {Windows.Forms.Message.Create(focused.Handle, &H100, New IntPtr(AscW(Char.ToUpper(key))), IntPtr.Zero)})
+                   wndProc.Invoke(focused, {Windows.Forms.Message.Create(focused.Handle, &H102, New IntPtr(AscW(key)), IntPtr.Zero)})
+               Next
+           End Sub)
+    End Sub
+
     ''' <summary>Runs action, which shows a message box; returns the message and closes the box.</summary>
     Public Function Message(action As Action(Of T)) As String
         Dim running = Form.BeginInvoke(action, Form)

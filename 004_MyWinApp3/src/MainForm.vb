@@ -38,6 +38,12 @@ Public Class MainForm
 
         Dim companyNo As String = txtCompanyNo.Text
 
+        ' Under Mono, a hidden edit box of the grid can keep text typed into the new row as an edit,
+        ' which the grid would write into the first row read below: every box goes back to navigate mode.
+        For Each column As DataGridTextBoxColumn In dgtsCustomer.GridColumnStyles
+            CType(column.TextBox, DataGridTextBox).IsInEditOrNavigateMode = True
+        Next
+
         'データセットをクリア
         ds.Clear()
 

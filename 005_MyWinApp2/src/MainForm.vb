@@ -49,6 +49,11 @@ Partial Public Class MainForm
         '----------------------------------------------------------------------------
         '   アダプタにコマンドオブジェクトをセットします
         '----------------------------------------------------------------------------
+        ' Under Mono, a hidden edit box of the grid can keep text typed into the new row as an edit,
+        ' which the grid would write into the first row read below: every box goes back to navigate mode.
+        For Each column As DataGridTextBoxColumn In dgtsCustomer.GridColumnStyles
+            CType(column.TextBox, DataGridTextBox).IsInEditOrNavigateMode = True
+        Next
         ds.Clear()
 
         cm.Connection = cn
